@@ -421,7 +421,7 @@ Partial Public Class MainScreen
         Cursor = Cursors.WaitCursor
 
         'Send 0x00 to 0x2B in byteBuff, as fake block number 0
-        InitPack(Commands.CMD_GETINFO)
+        InitPack(COMMAND.PCC_IDENT)
         deviceType = 0
 
         For idx = 0 To 43
@@ -476,7 +476,7 @@ Partial Public Class MainScreen
             deviceType = pcc_data(0)
             BtnFirmware.Text = "Upgrade firmware"
 
-            If deviceType = MODULE_TX Then
+            If deviceType = DEVICE.TRANSMITTER Then
                 TxtDevice.Text = "Transmitter"
                 TabMain.TabPages.Add(tabTrans)
                 TabMain.TabPages.Add(tabScan)
@@ -484,11 +484,11 @@ Partial Public Class MainScreen
                 FillPwrList(TxPwrMid)
                 FillPwrList(TxPwrMax)
                 ClearRssi()
-            ElseIf deviceType = MODULE_RX Then
+            ElseIf deviceType = DEVICE.RECEIVER Then
                 TxtDevice.Text = "Receiver"
                 TabMain.TabPages.Add(tabRecv)
                 TabMain.TabPages.Add(tabScan)
-            ElseIf deviceType = MODULE_BOOT Then
+            ElseIf deviceType = DEVICE.BOOTUPDATER Then
                 BtnFirmware.Text = "Upgrade bootloader"
                 TxtDevice.Text = "Boot updater"
             Else
@@ -545,15 +545,15 @@ Partial Public Class MainScreen
 
                 Sleep(550)
 
-                If deviceType = MODULE_TX Then
+                If deviceType = DEVICE.TRANSMITTER Then
                     TxRead()
                 End If
 
-                If deviceType = MODULE_RX Then
+                If deviceType = DEVICE.RECEIVER Then
                     RxRead()
                 End If
 
-                If deviceType <> MODULE_BOOT Then
+                If deviceType <> DEVICE.BOOTUPDATER Then
                     BtnSettings.Enabled = True
                     BtnSettings.Focus()
                     BtnSaveBkp.Enabled = True
@@ -599,7 +599,7 @@ Partial Public Class MainScreen
             Progress.Value = offs
         End If
 
-        InitPack(Commands.CMD_FLASH)
+        InitPack(COMMAND.PCC_WRITE_FLASH_BLOCK)
 
         AddressToPack(offs + user_base)
 
@@ -654,7 +654,7 @@ Partial Public Class MainScreen
             Exit Sub
         End If
 
-        If deviceType = MODULE_BOOT Then
+        If deviceType = DEVICE.BOOTUPDATER Then
             If SendBlock(Nothing, 4096) = False Then
                 Exit Sub
             End If
@@ -692,7 +692,7 @@ Partial Public Class MainScreen
 
     Public Function ReadConfigEE0() As Boolean
 
-        InitPack(Commands.CMD_READ)
+        InitPack(COMMAND.PCC_READ_EPROM_FROM_LEN)
         AddressToPack(0)
         AddToPack(&HFF)
         SendPack()
@@ -810,7 +810,7 @@ Partial Public Class MainScreen
 
     Private Sub RxBtnWrite_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles BtnWrite.Click
 
-        InitPack(Commands.CMD_WRITE)
+        InitPack(COMMAND.PCC_WRITE_CONFIG0)
 
         SetCfg0_u8(21, IIf(RxRbCppm.Checked, RCPROTO.RCP_CPPM, RCPROTO.RCP_SBUS))
 

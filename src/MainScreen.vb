@@ -188,7 +188,7 @@ Partial Public Class MainScreen
     ''' Port and speed are copied to My.Settings before any disconnect, so they are kept even if the
     ''' link teardown fails.
     ''' </summary>
-    Private Sub MainScreen_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.Closing
+    Private Sub MainScreen_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
 
         register.CloseDB()
         My.Settings.COMPort = COMPort.Text
