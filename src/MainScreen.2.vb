@@ -112,7 +112,7 @@ Partial Public Class MainScreen
         '---Discard older commands---
 
         If m_rsDiscard Then
-            SerialPort1.ReadExisting()
+            SerialPort1.DiscardInBuffer()
             m_rsDiscard = False
         End If
 
@@ -130,6 +130,8 @@ Partial Public Class MainScreen
                         SerialPort1.Write(byteBuf, 0, bblen)
                         bblen = 0
                     End If
+                    ' Mono's SerialPort raises no DataReceived, so the receiver is polled here.
+                    If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso SerialPort1.BytesToRead > 0 Then SerialPort1_DataReceived(Nothing, Nothing)
 
                 End If
 
@@ -388,7 +390,7 @@ Partial Public Class MainScreen
         SerialPort1.Parity = Ports.Parity.None
         SerialPort1.StopBits = Ports.StopBits.One
         SerialPort1.DataBits = 8
-        SerialPort1.ReceivedBytesThreshold = 1
+        If Type.GetType("Mono.Runtime") Is Nothing Then SerialPort1.ReceivedBytesThreshold = 1
 
         Try
             SerialPort1.Open()
