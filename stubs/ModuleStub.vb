@@ -54,7 +54,7 @@ Module ModuleStub
 
     ''' <summary>
     ''' A valid configuration as the firmware leaves it: five hop channels derived from the serial,
-    ''' failsafe 1500 µs on every channel, telemetry at 38400, firmware version 1.05.
+    ''' failsafe 1500 µs on every channel after 0.2 s, telemetry at 38400, firmware version 1.05.
     ''' </summary>
     Private Sub FactoryConfig(serial As Integer)
         eeprom(0) = 1
@@ -76,7 +76,7 @@ Module ModuleStub
             eeprom(60 + ch * 2) = 992 >> 8
             eeprom(61 + ch * 2) = 992 And 255
         Next
-        eeprom(93) = 100
+        eeprom(93) = 20
         eeprom(94) = 1
         eeprom(262) = 1
         eeprom(263) = 5
