@@ -33,6 +33,14 @@ Public Class ModuleLine
         WaitFor(Function() Log.Count > 0)
     End Sub
 
+    ''' <summary>
+    ''' Stops the stand-in, so the module falls silent on a line that stays up.
+    ''' </summary>
+    Public Sub Silence()
+        stub.Kill()
+        stub.WaitForExit()
+    End Sub
+
     Public Shared Sub WaitFor(condition As Func(Of Boolean))
         Dim until = Now.AddSeconds(10)
         While Not condition() AndAlso Now < until
