@@ -363,7 +363,7 @@ Partial Public Class MainScreen
                 ' fboard keep their earlier values.
                 ftype = nodeList.Item(0).Attributes.GetNamedItem("type").Value
                 fserial = nodeList.Item(0).Attributes.GetNamedItem("serial").Value
-                fboard = nodeList.Item(0).Attributes.GetNamedItem("board").Value
+                fboard = nodeList.Item(0).Attributes.GetNamedItem("Board").Value
             Catch ex As Exception
             End Try
 
