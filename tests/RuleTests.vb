@@ -111,6 +111,20 @@ Public Class RuleTests
     End Sub
 
     <Fact>
+    Public Sub BootloaderGoesFrom8000AndEndsWithAnEmptyBlockAt9000()
+        Dim file = Path.Combine(FreshFolder(), "boot.bot")
+        System.IO.File.WriteAllBytes(file, S19("S"c, &H8000, 512))
+        Using line As New ModuleLine(255), form = Connected()
+            Assert.Equal("Done.", Answering(AddressOf form.BtnFirmware.PerformClick, file).Last())
+            Assert.Equal({"flash block 8000 sum 0", "flash block 8080 sum 24512", "flash block 8100 sum 8128", "flash block 8180 sum 24512",
+                          "flash block 8000 sum 8128", "flash block 9000 sum 0"},
+                         line.Log.Where(Function(l) l.StartsWith("flash block")))
+            Assert.Equal("Boot updater", form.TxtDevice.Text)
+            form.Close()
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub RegisterGivesTheNextSerialAndAppends()
         FreshFolder()
         Dim register As New DeviceRegister
