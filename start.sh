@@ -13,6 +13,7 @@ stubs=$root/stubs/bin/Debug/net48/HermesStubs.exe
 port=/dev/ttyUSB-hermes
 
 trap 'kill $(jobs -p) 2>/dev/null' EXIT
+rm -f $port /tmp/hermes-module
 socat pty,raw,echo=0,link=$port pty,raw,echo=0,link=/tmp/hermes-module &
 while [ ! -e /tmp/hermes-module ]; do sleep 0.1; done
 mono "$stubs" /tmp/hermes-module $type 1000 0 0123456789ABCDEF01234567 &
