@@ -220,12 +220,12 @@ Partial Public Class MainScreen
         AddToPack(CrcL())
         AddToPack(CrcH())
 
-        bblen = bbIdx
-
         pcc_dev = 0
         pcc_cmd = 0
 
         pcc_state = RSTATE.IDLE
+
+        bblen = bbIdx
 
     End Sub
 
