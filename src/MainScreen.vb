@@ -168,8 +168,8 @@ Partial Public Class MainScreen
     End Sub
 
     ''' <summary>
-    ''' The Initialise button and its module-type label appear only when the register reports an
-    ''' entry or wwwAuth is set.
+    ''' The Initialise button and its module-type label and box appear only when the register reports
+    ''' an entry or wwwAuth is set.
     ''' </summary>
     Public Sub SetBtnInitialise()
 
@@ -180,6 +180,7 @@ Partial Public Class MainScreen
         Else
             BtnInitialize.Visible = False
             LbModuleType.Visible = False
+            TxModuleType.Visible = False
         End If
 
     End Sub
