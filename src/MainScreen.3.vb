@@ -229,6 +229,7 @@ Partial Public Class MainScreen
         result = initdevice.ShowDialog()
 
         If result = Windows.Forms.DialogResult.Cancel Then
+            initdevice.Dispose()
             Return
         End If
 
@@ -236,6 +237,7 @@ Partial Public Class MainScreen
         ' A serial of zero is refused before anything is sent.
         If pcc_serial = 0 Then
             MessageBox.Show("Invalid serial number", "Hermes")
+            initdevice.Dispose()
             Return
         End If
 
@@ -260,6 +262,7 @@ Partial Public Class MainScreen
             ' unchanged.
             Case Else
                 MessageBox.Show("Module unsupported yet!", "Hermes")
+                initdevice.Dispose()
                 Return
         End Select
 
@@ -301,6 +304,7 @@ Partial Public Class MainScreen
         Else
             MessageBox.Show("Error writing to device")
         End If
+        initdevice.Dispose()
 
         ' The device is reconnected only if it answered the disconnect. The one-second pause comes
         ' before the new connection.
