@@ -691,6 +691,7 @@ Partial Public Class MainScreen
             g.DrawLine(Pens.LightGray, 30, ysize + ch, 256 + 256, ysize + ch)
             g.DrawString((-ch / 2).ToString, font, Brushes.Red, 0, ysize + ch - 8)
         Next
+        font.Dispose()
 
     End Sub
 
