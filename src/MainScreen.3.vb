@@ -700,15 +700,15 @@ Partial Public Class MainScreen
     End Sub
 
     Private Sub RssiScanner_MouseMove(sender As Object, e As MouseEventArgs) Handles RssiScanner.MouseMove
-        ' Integer conversion rounds half to even, so x = 3 maps to channel 2. The clamp keeps the
-        ' index within the 256 entries that ClearRssi covers.
-        Dim ch As Integer = e.X / 2
+        ' Integer division keeps each channel's two pixels together, so x = 3 maps to channel 1. The
+        ' clamp keeps the index within the 256 entries that ClearRssi covers.
+        Dim ch As Integer = e.X \ 2
         If ch < 0 Then ch = 0
         If ch > 255 Then ch = 255
         Dim freq As Object = FreqFromCh(ch)
         Dim rssi0 As Integer = GetRssi0db()
         Dim rssi As Integer = -(rssi0 - rssiscan(ch))
-        ScanFreq.Text = ch.ToString & ":  " & freq.ToString & " kHz  " & rssi.ToString & " dBm"
+        ScanFreq.Text = ch.ToString & ":  " & freq.ToString & " MHz  " & rssi.ToString & " dBm"
     End Sub
 
     Private Sub RssiScanner_MouseClick(sender As Object, e As MouseEventArgs) Handles RssiScanner.MouseClick

@@ -1391,7 +1391,7 @@ Partial Public Class MainScreen
         Me.ScanFreq.Name = "ScanFreq"
         Me.ScanFreq.Size = New System.Drawing.Size(26, 13)
         Me.ScanFreq.TabIndex = 37
-        Me.ScanFreq.Text = "kHz"
+        Me.ScanFreq.Text = "MHz"
         '
         'BtnScanner
         '

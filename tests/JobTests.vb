@@ -223,7 +223,7 @@ Public Class JobTests
             Assert.Equal("scan", line.Log.Last())
             Dim raise = Sub(name As String, e As MouseEventArgs) GetType(Control).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form.RssiScanner, {e})
             raise("OnMouseMove", New MouseEventArgs(MouseButtons.None, 0, 200, 100, 0))
-            Assert.Matches("^100:  422\.500 kHz  -\d+ dBm$", form.ScanFreq.Text)
+            Assert.Matches("^100:  422\.500 MHz  -\d+ dBm$", form.ScanFreq.Text)
             raise("OnMouseClick", New MouseEventArgs(MouseButtons.Right, 1, 200, 100, 0))
             form.BtnScanner.PerformClick()
             Assert.Equal(3, line.Log.Where(Function(l) l = "scan").Count())
