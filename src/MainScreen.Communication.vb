@@ -23,7 +23,7 @@ Partial Public Class MainScreen
                     Case RSTATE.IDLE
 
                         Dim ch As Integer = SerialPort1.ReadByte
-                        If ch = 254 Then
+                        If ch = PCC_SEPA Then
                             pcc_state = RSTATE.GOT_START
                             InitCRC()
                         End If
@@ -197,7 +197,7 @@ Partial Public Class MainScreen
         InitCRC()
         bbIdx = 0
 
-        AddToPack(254)
+        AddToPack(PCC_SEPA)
         AddToPack(deviceType)
         AddToPack(cmd)
         AddToPack(0)
@@ -253,7 +253,7 @@ Partial Public Class MainScreen
 
         If pcc_state <> RSTATE.COMPLETED Then
             Return False
-        ElseIf (deviceType <> 0) And (pcc_dev <> deviceType) Then
+        ElseIf (deviceType <> DEVICE.UNKNOWN) And (pcc_dev <> deviceType) Then
             Return False
         ElseIf pccCmdSent <> pcc_cmd Then
             Return False
@@ -424,7 +424,7 @@ Partial Public Class MainScreen
 
         'Send 0x00 to 0x2B in byteBuff, as fake block number 0
         InitPack(COMMAND.PCC_IDENT)
-        deviceType = 0
+        deviceType = DEVICE.UNKNOWN
 
         For idx = 0 To 43
             byteBuf(idx) = idx
@@ -450,25 +450,25 @@ Partial Public Class MainScreen
             HelpCon.BackColor = Color.Honeydew
 
             If pcc_len < 25 Then
-                pcc_moduleType = 0
+                pcc_moduleType = MODULETYPE.E32_433T30D
             Else
                 pcc_moduleType = pcc_data(24)
             End If
 
             Select Case pcc_moduleType
 
-                Case 0
+                Case MODULETYPE.E32_433T30D
                     TxModuleType.Text = "433MHz 1000mW/30dBm"
-                Case 1
+                Case MODULETYPE.E32_433T20D
                     TxModuleType.Text = "433MHz 50mW/17dBm"
-                Case 16
+                Case MODULETYPE.E32_868T30D
                     TxModuleType.Text = "868MHz 1000mW/30dBm"
-                Case 17
+                Case MODULETYPE.E32_868T20D
                     TxModuleType.Text = "868MHz 50mW/17dBm"
-                Case 32
+                Case MODULETYPE.E32_915T30D
                     TxModuleType.Text = "915MHz 1000mW/30dBm"
                     Txt915note.Visible = True
-                Case 33
+                Case MODULETYPE.E32_915T20D
                     TxModuleType.Text = "915MHz 50mW/17dBm"
                     Txt915note.Visible = True
                 Case Else
@@ -522,7 +522,7 @@ Partial Public Class MainScreen
             TxtUID.Text &= pcc_data(20).ToString("X2")
             TxtUID.Text &= pcc_data(21).ToString("X2")
 
-            If deviceType <> 0 Then
+            If deviceType <> DEVICE.UNKNOWN Then
 
                 pcc_serial = pcc_data(4) + pcc_data(5) * 256 + pcc_data(6) * 65536
                 TxtSerial.Text = pcc_serial.ToString
@@ -730,16 +730,16 @@ Partial Public Class MainScreen
         RxGroupsActive(True)
 
         Dim ival As Integer
-        ival = GetCfg0_u8(57) + (GetCfg0_u8(58) * 256) + (GetCfg0_u8(59) * 65536)
+        ival = GetCfg0_u8(EPROM.PairCode0) + (GetCfg0_u8(EPROM.PairCode1) * 256) + (GetCfg0_u8(EPROM.PairCode2) * 65536)
         RxBindToSN.Text = ival.ToString
 
-        If GetCfg0_u8(21) = RCPROTO.RCP_SBUS Then
+        If GetCfg0_u8(EPROM.RCProtocol) = RCPROTO.RCP_SBUS Then
             RxRbSbus.Checked = True
         Else
             RxRbCppm.Checked = True
         End If
 
-        If GetCfg0_u8(94) = FAILSAFE.FSM_NORC Then
+        If GetCfg0_u8(EPROM.RxFailMode) = FAILSAFE.FSM_NORC Then
             RxRbFsNoRC.Checked = True
         Else
             RxRbFsChan.Checked = True
@@ -749,9 +749,9 @@ Partial Public Class MainScreen
         Dim idx As Integer
         Dim lq As Integer
 
-        code = GetCfg0_u8(48) And &H70
-        idx = GetCfg0_u8(48) And &HF
-        lq = GetCfg0_u8(48) And &H80
+        code = GetCfg0_u8(EPROM.RxRSSIOutMode) And RSSI.RSSI_MODE_MASK
+        idx = GetCfg0_u8(EPROM.RxRSSIOutMode) And RSSI.RSSI_CHAN_MASK
+        lq = GetCfg0_u8(EPROM.RxRSSIOutMode) And RSSI.RSSI_LQ_MASK
 
         RxNumRssiChan.Value = idx + 1
 
@@ -771,7 +771,7 @@ Partial Public Class MainScreen
 
         Dim tout As Double
 
-        tout = (GetCfg0_u8(93) * 10.0) / 1000.0
+        tout = (GetCfg0_u8(EPROM.RxFailTimeout) * 10.0) / 1000.0
 
         If tout > RxNumTimeToFs.Maximum Then
             tout = RxNumTimeToFs.Maximum
@@ -788,7 +788,7 @@ Partial Public Class MainScreen
             Dim dta As DataGridViewCell = RxDtaFsChan.Rows(idx).Cells(1)
 
             Try
-                Dim myint As Integer = getCfg0_u16(60 + (idx + idx))
+                Dim myint As Integer = getCfg0_u16(EPROM.RxCH1Fail + (idx + idx))
                 If myint > 2047 Then myint = 2047
                 myint = 880 + CUShort(CSng(myint) / 1.6011)
                 dta.Value = myint
@@ -797,7 +797,7 @@ Partial Public Class MainScreen
 
         Next
 
-        SetCombo(RxTelemBaud, GetCfg0_u8(50))
+        SetCombo(RxTelemBaud, GetCfg0_u8(EPROM.TelemetrySpeed))
 
         Hop0Ch.Value = ChanFreqFromCfg0(0)
 
@@ -814,39 +814,40 @@ Partial Public Class MainScreen
 
         InitPack(COMMAND.PCC_WRITE_CONFIG0)
 
-        SetCfg0_u8(21, IIf(RxRbCppm.Checked, RCPROTO.RCP_CPPM, RCPROTO.RCP_SBUS))
+        SetCfg0_u8(EPROM.RCProtocol, IIf(RxRbCppm.Checked, RCPROTO.RCP_CPPM, RCPROTO.RCP_SBUS))
 
         Dim code As Integer
 
         code = RxNumRssiChan.Value - 1
 
         If RxRbRssiChan.Checked Then
-            code = code Or &H10
+            code = code Or RSSI.RRSI_CHAN
         End If
 
         If RxRbRssiPwm.Checked Then
-            code = code Or &H20
+            code = code Or RSSI.RSSI_PWM
         End If
 
         If RxCbRssiLQ.Checked Then
-            code = code Or &H80
+            code = code Or RSSI.RSSI_LQ
         End If
 
-        SetCfg0_u8(48, code)
+        SetCfg0_u8(EPROM.RxRSSIOutMode, code)
 
         Dim tout As Integer
 
         tout = (RxNumTimeToFs.Value * 100)
-        SetCfg0_u8(93, tout)
+        SetCfg0_u8(EPROM.RxFailTimeout, tout)
 
-        SetCfg0_u8(94, IIf(RxRbFsNoRC.Checked, FAILSAFE.FSM_NORC, FAILSAFE.FSM_STORED))
+        SetCfg0_u8(EPROM.RxFailMode, IIf(RxRbFsNoRC.Checked, FAILSAFE.FSM_NORC, FAILSAFE.FSM_STORED))
 
         For idx = 0 To 15
             Dim dta As DataGridViewCell = RxDtaFsChan.Rows(idx).Cells(1)
-            SetCfg0_u16(60 + (idx + idx), CDbl(dta.Value - 880) * 1.601)
+            SetCfg0_u16(EPROM.RxCH1Fail + (idx + idx), CDbl(dta.Value - 880) * 1.601)
         Next
 
-        SetCfg0_u8(50, RxTelemBaud.SelectedIndex)
+        SetCfg0_u8(EPROM.TelemetrySpeed, RxTelemBaud.SelectedIndex)
+
 
         For idx = 0 To 254
             AddToPack(GetCfg0_u8(idx))

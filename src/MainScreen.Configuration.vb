@@ -10,36 +10,35 @@ Partial Public Class MainScreen
     Public Function TxRead() As Boolean
         If ReadConfigEE0() Then
             TxGroupsActive(True)
-            ' Byte 21 equal to zero means SBUS. Any other value shows as CPPM.
-            If GetCfg0_u8(21) = 0 Then
+            ' RCP_SBUS shows as SBUS. Any other value shows as CPPM.
+            If GetCfg0_u8(EPROM.RCProtocol) = RCPROTO.RCP_SBUS Then
                 TxRbSBUS.Checked = True
             Else
                 TxRbCPPM.Checked = True
             End If
             TxRbRLXtra.Checked = True
 
-            ' T20D modules (low nibble 1) get fixed indices 9, 8, 7, which are 10, 20 and 40 mW in
-            ' their ten-entry list, and the combos are locked. T30D modules load and edit bytes
-            ' 52..54.
-            If (pcc_moduleType And 15) = 0 Then
-                SetCombo(TxPwrMin, GetCfg0_u8(52))
-                SetCombo(TxPwrMid, GetCfg0_u8(53))
-                SetCombo(TxPwrMax, GetCfg0_u8(54))
+            ' T20D modules get fixed indices 10, 20 and 40 mW in their ten-entry list, and the
+            ' combos are locked. T30D modules load and edit the three power bytes.
+            If (pcc_moduleType And MODULETYPE.BOARDMASK) = MODULETYPE.MODULE30D Then
+                SetCombo(TxPwrMin, GetCfg0_u8(EPROM.TxPowerMin))
+                SetCombo(TxPwrMid, GetCfg0_u8(EPROM.TxPowerMid))
+                SetCombo(TxPwrMax, GetCfg0_u8(EPROM.TxPowerMax))
                 TxPwrMin.Enabled = True
                 TxPwrMid.Enabled = True
                 TxPwrMax.Enabled = True
             End If
-            If (pcc_moduleType And 15) = 1 Then
-                TxPwrMin.SelectedIndex = 9
-                TxPwrMid.SelectedIndex = 8
-                TxPwrMax.SelectedIndex = 7
+            If (pcc_moduleType And MODULETYPE.BOARDMASK) = MODULETYPE.MODULE20D Then
+                TxPwrMin.SelectedIndex = TXPWR.TXP_10mW
+                TxPwrMid.SelectedIndex = TXPWR.TXP_20mW
+                TxPwrMax.SelectedIndex = TXPWR.TXP_40mW
                 TxPwrMin.Enabled = False
                 TxPwrMid.Enabled = False
                 TxPwrMax.Enabled = False
             End If
 
-            SetNumeric(TxNumPwrChan, 1 + (GetCfg0_u8(55) And 15))
-            If (GetCfg0_u8(55) And 16) <> 0 Then
+            SetNumeric(TxNumPwrChan, 1 + (GetCfg0_u8(EPROM.TxPowerSel) And TXPWRSEL.TXP_SEL_CH_MASK))
+            If (GetCfg0_u8(EPROM.TxPowerSel) And TXPWRSEL.TXP_SEL_M1) <> 0 Then
                 TxRbPwrBtn.Checked = True
             Else
                 TxRbPwrChan.Checked = True
@@ -50,7 +49,7 @@ Partial Public Class MainScreen
             Hop2Ch.Value = ChanFreqFromCfg0(2)
             Hop3Ch.Value = ChanFreqFromCfg0(3)
             Hop4Ch.Value = ChanFreqFromCfg0(4)
-            SetCombo(TxTelemBaud, GetCfg0_u8(50))
+            SetCombo(TxTelemBaud, GetCfg0_u8(EPROM.TelemetrySpeed))
             Return True
         Else
             ' If the read fails, the hop channels fall back to the serial-derived defaults.
@@ -79,7 +78,7 @@ Partial Public Class MainScreen
     Public Function PwrIndexFromSel(sel As Integer) As Object
         Dim result As Object
         Select Case pcc_moduleType
-            Case 0, 1
+            Case MODULETYPE.E32_433T30D, MODULETYPE.E32_433T20D
                 result = sel
             Case Else
                 result = sel
@@ -90,7 +89,7 @@ Partial Public Class MainScreen
     Public Function SelFromPwrIndex(idx As Integer) As Object
         Dim result As Object
         Select Case pcc_moduleType
-            Case 0, 1
+            Case MODULETYPE.E32_433T30D, MODULETYPE.E32_433T20D
                 result = idx
             Case Else
                 result = idx
@@ -100,10 +99,10 @@ Partial Public Class MainScreen
 
     Public Sub FillPwrList(ByRef cb As ComboBox)
         cb.Items.Clear()
-        ' Types 0, 1, 17 and 33 list ten levels down to 10 mW; types 16 and 32 list seven, down to
-        ' 80 mW. Stored power indices point into this list.
+        ' The 433 types and the T20D types list ten levels down to 10 mW; the 868 and 915 T30D
+        ' types list seven, down to 80 mW. Stored power indices point into this list.
         Select Case pcc_moduleType
-            Case 0, 1, 17, 33
+            Case MODULETYPE.E32_433T30D, MODULETYPE.E32_433T20D, MODULETYPE.E32_868T20D, MODULETYPE.E32_915T20D
                 cb.Items.Add("1000 mW !")
                 cb.Items.Add("700 mW !")
                 cb.Items.Add("500 mW")
@@ -114,7 +113,7 @@ Partial Public Class MainScreen
                 cb.Items.Add("40 mW")
                 cb.Items.Add("20 mW")
                 cb.Items.Add("10 mW")
-            Case 16, 32
+            Case MODULETYPE.E32_868T30D, MODULETYPE.E32_915T30D
                 cb.Items.Add("1000 mW !")
                 cb.Items.Add("700 mW !")
                 cb.Items.Add("500 mW")
@@ -131,28 +130,29 @@ Partial Public Class MainScreen
             Return
         End If
 
-        SetCfg0_u8(21, IIf(TxRbCPPM.Checked, RCPROTO.RCP_CPPM, RCPROTO.RCP_SBUS))
-        ' Byte 56 is cleared on every write.
-        SetCfg0_u8(56, 0)
+        SetCfg0_u8(EPROM.RCProtocol, IIf(TxRbCPPM.Checked, RCPROTO.RCP_CPPM, RCPROTO.RCP_SBUS))
+        ' The link mode is set to LoRa on every write.
+        SetCfg0_u8(EPROM.LinkMode, LINK.LM_LoRa)
 
-        SetCfg0_u8(52, PwrIndexFromSel(TxPwrMin.SelectedIndex))
-        SetCfg0_u8(53, PwrIndexFromSel(TxPwrMid.SelectedIndex))
-        SetCfg0_u8(54, PwrIndexFromSel(TxPwrMax.SelectedIndex))
+        SetCfg0_u8(EPROM.TxPowerMin, PwrIndexFromSel(TxPwrMin.SelectedIndex))
+        SetCfg0_u8(EPROM.TxPowerMid, PwrIndexFromSel(TxPwrMid.SelectedIndex))
+        SetCfg0_u8(EPROM.TxPowerMax, PwrIndexFromSel(TxPwrMax.SelectedIndex))
 
-        ' TxRead decodes byte 55 as the channel count minus one in the low four bits, with bit
-        ' value 16 meaning button selection. The enum values added here must keep that layout.
-        SetCfg0_u8(55, TxNumPwrChan.Value - 1 + IIf(TxRbPwrBtn.Checked, TXPWRSEL.TXP_SEL_M1, TXPWRSEL.TXP_SEL_CH1))
+        ' TxRead decodes the power selection byte as the channel count minus one in the low four
+        ' bits, with TXP_SEL_M1 meaning button selection. The enum values added here must keep
+        ' that layout.
+        SetCfg0_u8(EPROM.TxPowerSel, TxNumPwrChan.Value - 1 + IIf(TxRbPwrBtn.Checked, TXPWRSEL.TXP_SEL_M1, TXPWRSEL.TXP_SEL_CH1))
 
-        SetCfg0_Chan(0, System.Convert.ToInt32(Hop0Ch.Value))
-        SetCfg0_Chan(1, System.Convert.ToInt32(Hop1Ch.Value))
-        SetCfg0_Chan(2, System.Convert.ToInt32(Hop2Ch.Value))
-        SetCfg0_Chan(3, System.Convert.ToInt32(Hop3Ch.Value))
-        SetCfg0_Chan(4, System.Convert.ToInt32(Hop4Ch.Value))
-        SetCfg0_u8(50, TxTelemBaud.SelectedIndex)
+        SetCfg0_Chan(0, Hop0Ch.Value)
+        SetCfg0_Chan(1, Hop1Ch.Value)
+        SetCfg0_Chan(2, Hop2Ch.Value)
+        SetCfg0_Chan(3, Hop3Ch.Value)
+        SetCfg0_Chan(4, Hop4Ch.Value)
+        SetCfg0_u8(EPROM.TelemetrySpeed, TxTelemBaud.SelectedIndex)
 
-        InitPack(9)
+        InitPack(COMMAND.PCC_WRITE_CONFIG0)
 
-        ' Command 9 carries the whole configuration block, bytes 0..254, in order.
+        ' PCC_WRITE_CONFIG0 carries the whole configuration block, bytes 0..254, in order.
         For i = 0 To 254
             AddToPack(GetCfg0_u8(i))
         Next
@@ -189,7 +189,7 @@ Partial Public Class MainScreen
         BtnConnect.Enabled = True
         BtnConnect.Focus()
 
-        InitPack(1)     'keymode enable
+        InitPack(COMMAND.PCC_EXIT)     'keymode enable
         SendPack()
 
         If (WaitForResponse(500) = False) Then
@@ -247,17 +247,17 @@ Partial Public Class MainScreen
         Me.TxModuleType.Text = initdevice.GetModuleType
         Select Case initdevice.GetModuleType
             Case "E32-433T30D"
-                pcc_moduleType = 0
+                pcc_moduleType = MODULETYPE.E32_433T30D
             Case "E32-433T20D"
-                pcc_moduleType = 1
+                pcc_moduleType = MODULETYPE.E32_433T20D
             Case "E32-915T30D"
-                pcc_moduleType = 32
+                pcc_moduleType = MODULETYPE.E32_915T30D
             Case "E32-915T20D"
-                pcc_moduleType = 33
+                pcc_moduleType = MODULETYPE.E32_915T20D
             Case "E32-868T30D"
-                pcc_moduleType = 16
+                pcc_moduleType = MODULETYPE.E32_868T30D
             Case "E32-868T20D"
-                pcc_moduleType = 17
+                pcc_moduleType = MODULETYPE.E32_868T20D
             ' An unsupported module returns before any packet is built, so the device is left
             ' unchanged.
             Case Else
@@ -267,35 +267,35 @@ Partial Public Class MainScreen
         End Select
 
         ' Save to eeprom
-        InitPack(4)
-        ' Yes selects device type 1 (transmitter, .txs) and No selects type 2 (receiver, .rxs).
+        InitPack(COMMAND.PCC_WRITE_EPROM_BYTES)
+        ' Yes selects the transmitter type (.txs) and No the receiver type (.rxs).
         ' Addresses 0..2 are cleared only when the type changes, so re-initialising with the same
         ' type leaves them as they were.
         If result = Windows.Forms.DialogResult.Yes Then
-            If deviceType <> 1 Then
-                AddressToPack(2) : AddToPack(0)
-                AddressToPack(1) : AddToPack(0)
-                AddressToPack(0) : AddToPack(0)
-                deviceType = 1
+            If deviceType <> DEVICE.TRANSMITTER Then
+                AddressToPack(EPROM.ownerEE0) : AddToPack(0)
+                AddressToPack(EPROM.validEE0) : AddToPack(0)
+                AddressToPack(EPROM.versionEE0) : AddToPack(0)
+                deviceType = DEVICE.TRANSMITTER
             End If
         End If
         If result = Windows.Forms.DialogResult.No Then
-            If deviceType <> 2 Then
-                AddressToPack(2) : AddToPack(0)
-                AddressToPack(1) : AddToPack(0)
-                AddressToPack(0) : AddToPack(0)
-                deviceType = 2
+            If deviceType <> DEVICE.RECEIVER Then
+                AddressToPack(EPROM.ownerEE0) : AddToPack(0)
+                AddressToPack(EPROM.validEE0) : AddToPack(0)
+                AddressToPack(EPROM.versionEE0) : AddToPack(0)
+                deviceType = DEVICE.RECEIVER
             End If
         End If
 
-        AddressToPack(265) : AddToPack(deviceType)
-        ' The serial is stored as three bytes at 259..261, low byte first, so only the low 24 bits
-        ' survive. 70000 = &H011170 gives &H70, &H11, &H01.
-        AddressToPack(259) : AddToPack(pcc_serial And &HFF)        'sn1
-        AddressToPack(260) : AddToPack(pcc_serial >> 8 And &HFF)   'sn2
-        AddressToPack(261) : AddToPack(pcc_serial >> 16 And &HFF)  'sn3
+        AddressToPack(EPROM.deviceType) : AddToPack(deviceType)
+        ' The serial is stored as three bytes, low byte first, so only the low 24 bits survive.
+        ' 70000 = &H011170 gives &H70, &H11, &H01.
+        AddressToPack(EPROM.Serial0) : AddToPack(pcc_serial And &HFF)        'sn1
+        AddressToPack(EPROM.Serial1) : AddToPack(pcc_serial >> 8 And &HFF)   'sn2
+        AddressToPack(EPROM.Serial2) : AddToPack(pcc_serial >> 16 And &HFF)  'sn3
         Me.TxtSerial.Text = pcc_serial.ToString()
-        AddressToPack(267) : AddToPack(pcc_moduleType)
+        AddressToPack(EPROM.moduleType) : AddToPack(pcc_moduleType)
         SendPack()
 
         If WaitForResponse(500) Then
@@ -453,9 +453,9 @@ Partial Public Class MainScreen
 
 
         Cursor = Cursors.WaitCursor
-        ' Command 6 reads 255 bytes from address 0. The reply must report exactly 255 bytes before
-        ' pcc_data is trusted.
-        InitPack(6)
+        ' PCC_READ_EPROM_FROM_LEN reads 255 bytes from address 0. The reply must report exactly 255
+        ' bytes before pcc_data is trusted.
+        InitPack(COMMAND.PCC_READ_EPROM_FROM_LEN)
         AddressToPack(0) : AddToPack(255)
         SendPack()
         If WaitForResponse(500) = False Or pcc_len <> 255 Then
@@ -480,23 +480,23 @@ Partial Public Class MainScreen
     End Function
 
     Private Sub BtnSaveBkp_Click(sender As Object, e As EventArgs) Handles BtnSaveBkp.Click
-        If deviceType = 1 Then
+        If deviceType = DEVICE.TRANSMITTER Then
             SaveToFile(True)
         End If
-        If deviceType = 2 Then
+        If deviceType = DEVICE.RECEIVER Then
             SaveToFile(False)
         End If
     End Sub
 
 
     Private Sub BtnRestoreBkp_Click(sender As Object, e As EventArgs) Handles BtnRestoreBkp.Click
-        If deviceType = 1 Then
+        If deviceType = DEVICE.TRANSMITTER Then
             If LoadFromFile(True) = False Then
                 Return
             End If
         End If
 
-        If deviceType = 2 Then
+        If deviceType = DEVICE.RECEIVER Then
             If LoadFromFile(False) = False Then
                 Return
             End If
@@ -508,9 +508,9 @@ Partial Public Class MainScreen
             Return
         End If
 
-        ' A file whose byte 0 is lower than the device's byte 0 is refused. Equal or higher is
+        ' A file whose EE0 version is lower than the device's is refused. Equal or higher is
         ' accepted.
-        If GetCfg0_u8(0) > fdata(0) Then
+        If GetCfg0_u8(EPROM.versionEE0) > fdata(EPROM.versionEE0) Then
             MessageBox.Show("Can't restore incompatible settings!", "Hermes")
             Return
         End If
@@ -522,17 +522,17 @@ Partial Public Class MainScreen
         End If
 
         ' Only bytes 0..254 are sent, even though the file may fill up to 512.
-        InitPack(9)
+        InitPack(COMMAND.PCC_WRITE_CONFIG0)
         For i = 0 To (254)
             AddToPack(fdata(i))
         Next
         SendPack()
         If WaitForResponse(400) = True Then
-            If deviceType = 1 Then
+            If deviceType = DEVICE.TRANSMITTER Then
                 ' The form reloads from the device so it shows what was actually stored.
                 TxRead()
             End If
-            If deviceType = 2 Then
+            If deviceType = DEVICE.RECEIVER Then
                 RxRead()
             End If
             MessageBox.Show("Settings restored", "Hermes")
@@ -546,15 +546,15 @@ Partial Public Class MainScreen
 
     Private Function FreqFromCh(ch As Integer) As String
         Dim freq As Double
-        If (pcc_moduleType And &HF0) = 0 Then
+        If (pcc_moduleType And MODULETYPE.FREQMASK) = MODULETYPE.MODULE433MHz Then
             ' Channels are 0.125 apart from the band base. Channel 164 on 433 gives 410 + 20.5 =
             ' "430.500". An unknown band returns "0.000".
             freq = 410 + ch * 0.125
         End If
-        If (pcc_moduleType And &HF0) = &H10 Then
+        If (pcc_moduleType And MODULETYPE.FREQMASK) = MODULETYPE.MODULE868MHz Then
             freq = 850 + ch * 0.125
         End If
-        If (pcc_moduleType And &HF0) = &H20 Then
+        If (pcc_moduleType And MODULETYPE.FREQMASK) = MODULETYPE.MODULE915MHz Then
             freq = 900 + ch * 0.125
         End If
         Return freq.ToString("N3")
@@ -587,7 +587,7 @@ Partial Public Class MainScreen
 
 
     Public Sub Scan(selTab As Integer)
-        InitPack(13)
+        InitPack(COMMAND.PCC_SCAN)
         SendPack()
         If (WaitForResponse(600) = True) Then
             ' Only entries 0..254 are copied. Entry 255 keeps its earlier value.
@@ -629,17 +629,17 @@ Partial Public Class MainScreen
     Private Function GetRssi0db() As Integer
         Dim rssi0 As Integer
         Select Case pcc_moduleType
-            Case 0
+            Case MODULETYPE.E32_433T30D
                 rssi0 = 164
-            Case 1
+            Case MODULETYPE.E32_433T20D
                 rssi0 = 164
-            Case &H20
+            Case MODULETYPE.E32_915T30D
                 rssi0 = 157
-            Case &H21
+            Case MODULETYPE.E32_915T20D
                 rssi0 = 157
-            Case &H10
+            Case MODULETYPE.E32_868T30D
                 rssi0 = 157
-            Case &H11
+            Case MODULETYPE.E32_868T20D
                 rssi0 = 157
             Case Else
                 rssi0 = 164
@@ -652,7 +652,8 @@ Partial Public Class MainScreen
 
         Dim g As Graphics = e.Graphics
         ' The plot stays blank until a device type is known and a scan has filled entry 0.
-        If (deviceType = 0 Or rssiscan(0) = 0) Then
+        If (deviceType = DEVICE.UNKNOWN Or rssiscan(0) = 0) Then
+
             g.Clear(Color.White)
             Return
         End If

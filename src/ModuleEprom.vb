@@ -114,8 +114,8 @@ Module ModuleEprom
         Dim freq As UInt32
         Dim chan As Integer = 0
 
-        freq = GetCfg0_u8(24 + hop * 3) * 4000
-        freq += GetCfg0_u8(23 + hop * 3) * 125 / 8
+        freq = GetCfg0_u8(EPROM.Freq0MSB + hop * 3) * 4000
+        freq += GetCfg0_u8(EPROM.Freq0MID + hop * 3) * 125 / 8
         ' The 2400 MHz band and any other unmatched band leave the channel at 0.
         Select Case (pcc_moduleType And MODULETYPE.FREQMASK)
             Case MODULETYPE.MODULE433MHz
@@ -150,9 +150,10 @@ Module ModuleEprom
             Case MODULETYPE.MODULE915MHz
                 freq = &HE100 + chan * 8
         End Select
-        SetCfg0_u8(24 + hop * 3, (freq >> 8) And &HFF)
-        SetCfg0_u8(23 + hop * 3, freq And &HFF)
-        SetCfg0_u8(22 + hop * 3, 0)
+        SetCfg0_u8(EPROM.Freq0MSB + hop * 3, (freq >> 8) And &HFF)
+        SetCfg0_u8(EPROM.Freq0MID + hop * 3, freq And &HFF)
+        SetCfg0_u8(EPROM.Freq0LSB + hop * 3, 0)
+
     End Sub
 
 
