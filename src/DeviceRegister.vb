@@ -1,5 +1,4 @@
 Public Class DeviceRegister
-    Dim file
     Private path As String = "c:\garrolio_register\"
     Public opened As Boolean = False
     Public exists As Boolean = False

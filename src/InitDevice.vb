@@ -51,7 +51,7 @@ Public Class InitDevice
         Return
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles BtnGen.Click
+    Private Sub BtnGen_Click(sender As Object, e As EventArgs) Handles BtnGen.Click
         ' Zero means no suggested serial, so the current value stays.
         If nextsn <> 0 Then
             NumSerial.Value = nextsn

@@ -89,7 +89,7 @@ Partial Public Class MainScreen
 
                     Case RSTATE.COMPLETED
 
-                        Dim ch As Integer = SerialPort1.ReadByte
+                        SerialPort1.ReadByte()
 
                 End Select
 
@@ -107,7 +107,6 @@ Partial Public Class MainScreen
     Private Sub bw_play_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles bw_play.DoWork
 
         Dim worker As BackgroundWorker = CType(sender, BackgroundWorker)
-        Dim gotoLastmsg As Integer = e.Argument
 
         '---Discard older commands---
 
@@ -586,7 +585,6 @@ Partial Public Class MainScreen
     Private Sub DtaFsChan_CellValidating(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellValidatingEventArgs) Handles RxDtaFsChan.CellValidating
 
         If e.ColumnIndex = 0 Then Return
-        Dim dta As DataGridViewCell = RxDtaFsChan.Rows(e.RowIndex).Cells(e.ColumnIndex)
 
         If (Val(e.FormattedValue) < 880) Or Val(e.FormattedValue) > 2158 Then
             MessageBox.Show("Enter value between 880 and 2158 microseconds", "Hermes")
@@ -847,7 +845,6 @@ Partial Public Class MainScreen
         Next
 
         SetCfg0_u8(EPROM.TelemetrySpeed, RxTelemBaud.SelectedIndex)
-
 
         For idx = 0 To 254
             AddToPack(GetCfg0_u8(idx))

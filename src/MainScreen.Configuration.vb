@@ -3,9 +3,6 @@ Imports System.Xml
 Partial Public Class MainScreen
     Inherits System.Windows.Forms.Form
 
-    'Required by the Windows Form Designer
-
-
 #Region "Tx"
     Public Function TxRead() As Boolean
         If ReadConfigEE0() Then
@@ -124,7 +121,7 @@ Partial Public Class MainScreen
         End Select
     End Sub
 
-    Private Sub TxBtnWrite_Click_1(sender As Object, e As EventArgs) Handles TxBtnWrite.Click
+    Private Sub TxBtnWrite_Click(sender As Object, e As EventArgs) Handles TxBtnWrite.Click
         If (CheckFreq() = False) Then
             Hop0Ch.Focus()
             Return
@@ -653,7 +650,6 @@ Partial Public Class MainScreen
         Dim g As Graphics = e.Graphics
         ' The plot stays blank until a device type is known and a scan has filled entry 0.
         If (deviceType = DEVICE.UNKNOWN Or rssiscan(0) = 0) Then
-
             g.Clear(Color.White)
             Return
         End If

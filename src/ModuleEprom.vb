@@ -153,7 +153,6 @@ Module ModuleEprom
         SetCfg0_u8(EPROM.Freq0MSB + hop * 3, (freq >> 8) And &HFF)
         SetCfg0_u8(EPROM.Freq0MID + hop * 3, freq And &HFF)
         SetCfg0_u8(EPROM.Freq0LSB + hop * 3, 0)
-
     End Sub
 
 
