@@ -15,7 +15,7 @@ Partial Public Class MainScreen
             End If
             TxRbRLXtra.Checked = True
 
-            ' T20D modules get fixed indices 10, 20 and 40 mW in their ten-entry list, and the
+            ' T20D modules get the fixed levels 10, 20 and 40 mW from their ten-entry list, and the
             ' combos are locked. T30D modules load and edit the three power bytes.
             If (pcc_moduleType And MODULETYPE.BOARDMASK) = MODULETYPE.MODULE30D Then
                 SetCombo(TxPwrMin, GetCfg0_u8(EPROM.TxPowerMin))
